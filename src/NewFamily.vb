@@ -190,7 +190,7 @@ Public Class NewFamily
 
 
         bsBenefitFamily.RaiseListChangedEvents = False
-        bsBenefitFamily.DataSource = _presenter.Item(id)
+        bsBenefitFamily.DataSource = _presenter.Data(id)
         _presenter.ShowHidden()
         bsBenefitFamily.RaiseListChangedEvents = True
 

@@ -84,13 +84,17 @@ Public Class NewFamilyPresenter
         ' The header flags hidden over-age or deceased members only while they are being hidden.
         ' Once they are shown, the flag is cleared.
         Me.View.ShowOverAgeAndDeceased = _datamodule.ShowingOverAgeAndDeceased
-        UpdateFamilyHeader(_datamodule.BenefitFamily.OverAgeDeceasedExist AndAlso (Not _datamodule.ShowingOverAgeAndDeceased), _
-                           _datamodule.BenefitFamily.FosterParticipants)
+        ShowHidden()
         Me.View.LoadMembers()
     End Sub
+    ''' <summary>
+    ''' The header and the view's "Hidden Members" label show whether over-age or deceased members
+    ''' exist and are being hidden.
+    ''' </summary>
     Public Sub ShowHidden()
-        UpdateFamilyHeader(_datamodule.BenefitFamily.OverAgeDeceasedExist AndAlso (Not _datamodule.ShowingOverAgeAndDeceased), _
-                           _datamodule.BenefitFamily.FosterParticipants)
+        Dim hidden As Boolean = _datamodule.BenefitFamily.OverAgeDeceasedExist AndAlso (Not _datamodule.ShowingOverAgeAndDeceased)
+        UpdateFamilyHeader(hidden, _datamodule.BenefitFamily.FosterParticipants)
+        Me.View.ShowHidden(hidden)
     End Sub
 #Region "View Accessors"
     <ServiceDependency()> _
