@@ -35,10 +35,10 @@ Namespace TALMEBEX.CSViewModule
         Public Event FamilyAlertsUpdate As EventHandler(Of EventArgs(Of Enumerations.FamilyAlertUpdateData))
 
         ''' <summary>
-        ''' Carries the output language the printouts are offered in.
+        ''' Asks the shell to offer the family's printouts, in its output language when printed.
         ''' </summary>
         <EventPublication("Add Printout Menu Items", PublicationScope.Global)> _
-        Public Event PrintoutMenuItemsAdd As EventHandler(Of EventArgs(Of String))
+        Public Event PrintoutMenuItemsAdd As EventHandler(Of System.EventArgs)
 
         <EventPublication("Remove Printout Menu Items", PublicationScope.Global)> _
         Public Event PrintoutMenuItemsRemove As EventHandler(Of System.EventArgs)
@@ -161,8 +161,7 @@ Namespace TALMEBEX.CSViewModule
         End Sub
 
         Public Sub AddPrintoutMenuItems()
-            Dim family As cBenefitFamily = DataModule.BenefitFamily
-            If family IsNot Nothing Then RaiseEvent PrintoutMenuItemsAdd(Me, New EventArgs(Of String)(family.OutputLanguageCd))
+            RaiseEvent PrintoutMenuItemsAdd(Me, System.EventArgs.Empty)
         End Sub
 
         ''' <summary>

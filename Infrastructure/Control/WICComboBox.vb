@@ -19,7 +19,10 @@ Namespace TALMEBEX.Infrastructure.Control
         Private _myList As IList
         Private _myActiveList As IList
         Private _readOnly As Boolean
-        Private _boundValue As Object
+        ''' <summary>
+        ''' The list of the last selection change; another one means the list was replaced.
+        ''' </summary>
+        Private _lastList As Object
 #End Region
 
         Public Sub New()
@@ -31,7 +34,7 @@ Namespace TALMEBEX.Infrastructure.Control
         Public Property Type As AcceptedType
 
         ''' <summary>
-        ''' Every item, used to show a stored value that the active list lacks.
+        ''' Every item, used to show a bound value that the active list lacks.
         ''' </summary>
         Public Property MyList() As IList
             Get
@@ -39,7 +42,6 @@ Namespace TALMEBEX.Infrastructure.Control
             End Get
             Set(ByVal value As IList)
                 _myList = value
-                RefreshList()
             End Set
         End Property
 
@@ -52,7 +54,7 @@ Namespace TALMEBEX.Infrastructure.Control
             End Get
             Set(ByVal value As IList)
                 _myActiveList = value
-                RefreshList()
+                If value IsNot Nothing Then DataSource = ActiveItems()
             End Set
         End Property
 
@@ -71,6 +73,17 @@ Namespace TALMEBEX.Infrastructure.Control
 #End Region
 
 #Region "Methods"
+        ''' <summary>
+        ''' A value picked from the list is written to the bound value at once, so the screen's own
+        ''' handlers see it; the selection that comes with a new list is not.
+        ''' </summary>
+        Protected Overrides Sub OnSelectedIndexChanged(ByVal e As EventArgs)
+            Dim b As Binding = DataBindings("SelectedValue")
+            If b IsNot Nothing AndAlso SelectedIndex >= 0 AndAlso DataSource Is _lastList AndAlso b.BindingManagerBase.Position >= 0 Then b.WriteValue()
+            _lastList = DataSource
+            MyBase.OnSelectedIndexChanged(e)
+        End Sub
+
         Private Sub OnBindingsChanged(ByVal sender As Object, ByVal e As CollectionChangeEventArgs)
             Dim b As Binding = TryCast(e.Element, Binding)
             If e.Action = CollectionChangeAction.Add AndAlso b IsNot Nothing AndAlso b.PropertyName = "SelectedValue" Then
@@ -79,32 +92,28 @@ Namespace TALMEBEX.Infrastructure.Control
         End Sub
 
         ''' <summary>
-        ''' Notes the value the binding is about to show, and adds its item when the list lacks it.
+        ''' When the bound value is only in the full list, its item joins the active ones so that it
+        ''' shows.
         ''' </summary>
         Private Sub OnBoundValueFormat(ByVal sender As Object, ByVal e As ConvertEventArgs)
-            _boundValue = e.Value
-            If Not Holds(TryCast(DataSource, IList), _boundValue) Then RefreshList()
+            If _myActiveList Is Nothing OrElse _myList Is Nothing OrElse Holds(TryCast(DataSource, IList), e.Value) Then Return
+            Dim items As IList = ActiveItems()
+            For Each item As Object In _myList
+                If Object.Equals(ValueOf(item), e.Value) Then items.Add(item)
+            Next
+            DataSource = items
         End Sub
 
         ''' <summary>
-        ''' Binds the active list plus the full list's item for the bound value, when only the full
-        ''' list holds it.
+        ''' A new list of the active list's kind holding its items.
         ''' </summary>
-        Private Sub RefreshList()
-            If _myActiveList Is Nothing Then Return
+        Private Function ActiveItems() As IList
             Dim items As IList = CType(Activator.CreateInstance(_myActiveList.GetType()), IList)
             For Each item As Object In _myActiveList
                 items.Add(item)
             Next
-            If Not Holds(items, _boundValue) AndAlso _myList IsNot Nothing Then
-                For Each item As Object In _myList
-                    If Object.Equals(ValueOf(item), _boundValue) Then items.Add(item)
-                Next
-            End If
-            DataSource = items
-            Dim b As Binding = DataBindings("SelectedValue")
-            If b IsNot Nothing AndAlso b.BindingManagerBase IsNot Nothing AndAlso b.BindingManagerBase.Count > 0 Then b.ReadValue()
-        End Sub
+            Return items
+        End Function
 
         Private Function Holds(ByVal items As IList, ByVal value As Object) As Boolean
             If value Is Nothing OrElse TypeOf value Is DBNull Then Return True

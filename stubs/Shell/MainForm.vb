@@ -157,9 +157,9 @@ Public Class MainForm
     End Sub
 
     <EventSubscription("Add Printout Menu Items", Thread:=ThreadOption.UserInterface)> _
-    Public Sub OnAddPrintouts(ByVal sender As Object, ByVal e As EventArgs(Of String))
+    Public Sub OnAddPrintouts(ByVal sender As Object, ByVal e As System.EventArgs)
         Printouts.DropDownItems.Clear()
-        Printouts.DropDownItems.Add("Family summary (" & e.Data & ")", Nothing, Sub() Status.Text = "Printout asked for: family summary in " & e.Data)
+        Printouts.DropDownItems.Add("Family summary", Nothing, Sub() Status.Text = "Printout asked for: family summary in " & _services.BenefitFamily.OutputLanguageCd)
     End Sub
 
     <EventSubscription("Remove Printout Menu Items", Thread:=ThreadOption.UserInterface)> _
@@ -169,7 +169,10 @@ Public Class MainForm
 
     <EventSubscription("Build Participant", Thread:=ThreadOption.UserInterface)> _
     Public Sub OnBuildParticipant(ByVal sender As Object, ByVal e As System.EventArgs)
-        Status.Text = "Build Participant: member id " & CStr(_rootWorkItem.Items("FFMemberID"))
+        ' The member id is taken, as the participant screen takes it, so the next member gets its own.
+        Dim memberId As Object = _rootWorkItem.Items("FFMemberID")
+        _rootWorkItem.Items.Remove(memberId)
+        Status.Text = "Build Participant: member id " & CStr(memberId)
     End Sub
 
     <EventSubscription("ExistingMemberPopUp", Thread:=ThreadOption.UserInterface)> _
