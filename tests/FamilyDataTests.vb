@@ -161,7 +161,7 @@ Public Class FamilyDataTests
         Assert.Equal("B   ", p.DefaultFBIssuance)
         Assert.Equal("Endorser:", p.EndorserLabel)
         Assert.Equal("Endorser", p.HeadOfHouseholdLabel)
-        Assert.Equal({Nothing, "Edith Young"}, p.Educators.Select(Function(e) e.Name))
+        Assert.Equal({"", "Edith Young"}, p.Educators.Select(Function(e) e.Name))
         Assert.Equal({"", "Ann Lee", "Zoe Park"}, p.ActiveBFPCs.Select(Function(b) b.FirstLastName))
         Assert.Equal({"", "Ann Lee", "Bea Stone", "Zoe Park"}, p.BFPCs.Select(Function(b) b.FirstLastName))
         Assert.Equal(4, p.InvestigatorFamilyCodes.cCodeList.Count)

@@ -73,11 +73,11 @@ Public Class BackEndServices
 
 #Region "Lists"
     ''' <summary>
-    ''' The items, active ones only when asked, after an empty one when asked.
+    ''' The items, active ones only when asked, after the blank item when one is given.
     ''' </summary>
-    Private Shared Function Pick(Of T As New)(ByVal items As IEnumerable(Of T), ByVal addBlankItem As Boolean, ByVal activeOnly As Boolean, ByVal isActive As Func(Of T, Boolean)) As ClientList(Of T)
+    Private Shared Function Pick(Of T As Class)(ByVal items As IEnumerable(Of T), ByVal blank As T, ByVal activeOnly As Boolean, ByVal isActive As Func(Of T, Boolean)) As ClientList(Of T)
         Dim list As New ClientList(Of T)
-        If addBlankItem Then list.Add(New T)
+        If blank IsNot Nothing Then list.Add(blank)
         list.AddRange(items.Where(Function(item) Not activeOnly OrElse isActive(item)))
         Return list
     End Function
@@ -88,21 +88,19 @@ Public Class BackEndServices
 
     Public Function GetCodeList(ByVal codeTypeId As Integer, ByVal addBlankItem As Boolean, ByVal activeOnly As Boolean) As cCodeType Implements ICodeService.GetCodeList
         Dim codes As ClientList(Of cCode) = _data.CodeTables.First(Function(t) t.Type = codeTypeId).Codes
-        Dim result As New cCodeType With {.cCodeList = Pick(codes, False, activeOnly, Function(c) c.ActiveIn)}
-        If addBlankItem Then result.cCodeList.Insert(0, New cCode With {.AssignedCd = "", .LongDc = ""})
-        Return result
+        Return New cCodeType With {.cCodeList = Pick(codes, If(addBlankItem, New cCode With {.AssignedCd = "", .LongDc = ""}, Nothing), activeOnly, Function(c) c.ActiveIn)}
     End Function
 
     Public Function GetClinics(ByVal activeOnly As Boolean) As ClientList(Of cClinicList) Implements ILocalAgencyService.GetClinics
-        Return Pick(_data.Clinics, False, activeOnly, Function(c) c.ActiveIn)
+        Return Pick(_data.Clinics, Nothing, activeOnly, Function(c) c.ActiveIn)
     End Function
 
     Public Function GetClinicsInMyLocalAgencies(ByVal activeOnly As Boolean) As ClientList(Of cClinicList) Implements ILocalAgencyService.GetClinicsInMyLocalAgencies
-        Return Pick(_data.Clinics.Where(Function(c) c.LA_ID = _data.User.LAID), False, activeOnly, Function(c) c.ActiveIn)
+        Return Pick(_data.Clinics.Where(Function(c) c.LA_ID = _data.User.LAID), Nothing, activeOnly, Function(c) c.ActiveIn)
     End Function
 
     Public Function GetMyClinics(ByVal activeOnly As Boolean, ByVal excludeSeparateSnapshotIn As Boolean, ByVal laId As Guid) As ClientList(Of cClinicList) Implements ILocalAgencyService.GetMyClinics
-        Return Pick(_data.Clinics.Where(Function(c) c.LA_ID = laId AndAlso Not (excludeSeparateSnapshotIn AndAlso c.SeparateSnapshotIn)), False, activeOnly, Function(c) c.ActiveIn)
+        Return Pick(_data.Clinics.Where(Function(c) c.LA_ID = laId AndAlso Not (excludeSeparateSnapshotIn AndAlso c.SeparateSnapshotIn)), Nothing, activeOnly, Function(c) c.ActiveIn)
     End Function
 
     Public Function GetMyClinics(ByVal activeOnly As Boolean) As ClientList(Of cClinicList) Implements ILocalAgencyService.GetMyClinics
@@ -114,11 +112,11 @@ Public Class BackEndServices
     End Function
 
     Public Function GetOrganizations(ByVal clinicId As Guid, ByVal includeInactive As Boolean) As ClientList(Of cOrganizationReadOnly) Implements IOrganizationService.GetOrganizations
-        Return Pick(_data.Organizations.Where(Function(o) o.Cln_ID = clinicId), False, Not includeInactive, Function(o) o.Status = "A")
+        Return Pick(_data.Organizations.Where(Function(o) o.Cln_ID = clinicId), Nothing, Not includeInactive, Function(o) o.Status = "A")
     End Function
 
     Public Function GetOrganizations(ByVal includeInactive As Boolean) As ClientList(Of cOrganizationReadOnly) Implements IOrganizationService.GetOrganizations
-        Return Pick(_data.Organizations, False, Not includeInactive, Function(o) o.Status = "A")
+        Return Pick(_data.Organizations, Nothing, Not includeInactive, Function(o) o.Status = "A")
     End Function
 
     Public Function GetAgencyBFPCs(ByVal laId As Guid, ByVal addBlankItem As Boolean) As ClientList(Of cBFPCReadOnly) Implements IBFPCService.GetAgencyBFPCs
@@ -126,15 +124,18 @@ Public Class BackEndServices
     End Function
 
     Public Function GetAgencyBFPCs(ByVal laId As Guid, ByVal addBlankItem As Boolean, ByVal activeOnly As Boolean) As ClientList(Of cBFPCReadOnly) Implements IBFPCService.GetAgencyBFPCs
-        Return Pick(_data.BFPCs.Where(Function(b) b.LA_ID = laId), addBlankItem, activeOnly, Function(b) b.ActiveIn)
+        Return Pick(_data.BFPCs.Where(Function(b) b.LA_ID = laId), If(addBlankItem, New cBFPCReadOnly, Nothing), activeOnly, Function(b) b.ActiveIn)
     End Function
 
     Public Function GetClinicEducators(ByVal clinicId As Guid, ByVal addBlankItem As Boolean, ByVal activeOnly As Boolean) As ClientList(Of cClinicEducatorReadOnly) Implements IClinicEducatorService.GetClinicEducators
-        Return Pick(_data.Educators.Where(Function(e) e.Cln_ID = clinicId), addBlankItem, activeOnly, Function(e) e.ActiveIn)
+        Return Pick(_data.Educators.Where(Function(e) e.Cln_ID = clinicId), BlankEducator(addBlankItem), activeOnly, Function(e) e.ActiveIn)
     End Function
 
     Public Function GetClinicEducators(ByVal addBlankItem As Boolean) As ClientList(Of cClinicEducatorReadOnly) Implements IClinicEducatorService.GetClinicEducators
-        Return Pick(_data.Educators, addBlankItem, False, Function(e) e.ActiveIn)
+        Return Pick(_data.Educators, BlankEducator(addBlankItem), False, Function(e) e.ActiveIn)
+    End Function
+    Private Shared Function BlankEducator(ByVal addBlankItem As Boolean) As cClinicEducatorReadOnly
+        Return If(addBlankItem, New cClinicEducatorReadOnly With {.Name = ""}, Nothing)
     End Function
 #End Region
 
