@@ -24,6 +24,7 @@ Public Class MainForm
     Public ReadOnly Status As New Label
     Public ReadOnly Printouts As New ToolStripMenuItem("&Printouts")
     Private ReadOnly _menu As New MenuStrip
+    Private ReadOnly _open As New ToolStripMenuItem("&Open")
     Private _hidden As Boolean
     Private _foster As Boolean
 #End Region
@@ -57,12 +58,8 @@ Public Class MainForm
         Text = "Clinic Services"
         ClientSize = New Size(820, 700)
         Dim family As New ToolStripMenuItem("&Family")
-        Dim open As New ToolStripMenuItem("&Open")
-        For Each stored As cBenefitFamily In services.Data.Families
-            Dim id As Guid = stored.ID
-            open.DropDownItems.Add("Family " & stored.FamilyID, Nothing, Sub() OpenFamily(id))
-        Next
-        family.DropDownItems.Add(open)
+        FillOpenMenu()
+        family.DropDownItems.Add(_open)
         family.DropDownItems.Add("&New family", Nothing, Sub() StartNewFamily())
         family.DropDownItems.Add("Family &intake", Nothing, Sub() ShowFamilyIntake())
         family.DropDownItems.Add("Show over-age and &deceased", Nothing, Sub() ToggleOverAgeAndDeceased())
@@ -111,6 +108,18 @@ Public Class MainForm
 
     Public Sub SaveFamily()
         RaiseEvent SaveRequested(Me, System.EventArgs.Empty)
+        FillOpenMenu()
+    End Sub
+
+    ''' <summary>
+    ''' Offers every stored family, one saved just now too.
+    ''' </summary>
+    Private Sub FillOpenMenu()
+        _open.DropDownItems.Clear()
+        For Each stored As cBenefitFamily In _services.Data.Families
+            Dim id As Guid = stored.ID
+            _open.DropDownItems.Add("Family " & stored.FamilyID, Nothing, Sub() OpenFamily(id))
+        Next
     End Sub
 
     Public Sub RefreshFamily()
