@@ -21,11 +21,6 @@ Namespace Microsoft.Practices.CompositeUI
     Public Class ServiceMissingException
         Inherits Exception
 
-        ''' <summary>Creates the exception with a message.</summary>
-        Public Sub New(ByVal message As String)
-            MyBase.New(message)
-        End Sub
-
         ''' <summary>Creates the exception naming the missing service type.</summary>
         Public Sub New(ByVal serviceType As Type)
             MyBase.New("Service " & If(serviceType Is Nothing, "(null)", serviceType.FullName) & " is not available in the current context.")

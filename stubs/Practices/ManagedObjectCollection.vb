@@ -17,7 +17,6 @@ Namespace Microsoft.Practices.CompositeUI
 
         ''' <summary>Adds an existing object (injecting its properties and registering its events); a Nothing id becomes a new Guid.</summary>
         Public Sub Add(ByVal item As TItem, ByVal id As String)
-            If item Is Nothing Then Throw New ArgumentNullException(NameOf(item))
             id = CheckId(id)
             Dim child As WorkItem = TryCast(item, WorkItem)
             If child IsNot Nothing AndAlso child IsNot _owner AndAlso child.Parent Is Nothing Then child.SetParent(_owner)
@@ -49,31 +48,15 @@ Namespace Microsoft.Practices.CompositeUI
 
         ''' <summary>True when an object is stored under id.</summary>
         Public Function Contains(ByVal id As String) As Boolean
-            If id Is Nothing Then Return False
-            SyncLock _items
-                Return _items.ContainsKey(id)
-            End SyncLock
+            Return id IsNot Nothing AndAlso _items.ContainsKey(id)
         End Function
 
         ''' <summary>The object stored under id, or Nothing.</summary>
         Default Public ReadOnly Property Item(ByVal id As String) As TItem
             Get
                 Dim found As TItem = Nothing
-                If id IsNot Nothing Then
-                    SyncLock _items
-                        _items.TryGetValue(id, found)
-                    End SyncLock
-                End If
+                If id IsNot Nothing Then _items.TryGetValue(id, found)
                 Return found
-            End Get
-        End Property
-
-        ''' <summary>Number of stored objects.</summary>
-        Public ReadOnly Property Count As Integer
-            Get
-                SyncLock _items
-                    Return _items.Count
-                End SyncLock
             End Get
         End Property
 
@@ -81,13 +64,11 @@ Namespace Microsoft.Practices.CompositeUI
         Public Sub Remove(ByVal item As TItem)
             If item Is Nothing Then Return
             Dim key As String = Nothing
-            SyncLock _items
-                For Each pair As KeyValuePair(Of String, TItem) In _items
-                    If Object.Equals(pair.Value, item) Then key = pair.Key : Exit For
-                Next
-                If key Is Nothing Then Return
-                _items.Remove(key)
-            End SyncLock
+            For Each pair As KeyValuePair(Of String, TItem) In _items
+                If Object.Equals(pair.Value, item) Then key = pair.Key : Exit For
+            Next
+            If key Is Nothing Then Return
+            _items.Remove(key)
             _owner.Broker.Unregister(item)
         End Sub
 
@@ -97,9 +78,7 @@ Namespace Microsoft.Practices.CompositeUI
 
         ''' <summary>Enumerates a snapshot of the stored objects.</summary>
         Public Function GetEnumerator() As IEnumerator(Of TItem) Implements IEnumerable(Of TItem).GetEnumerator
-            SyncLock _items
-                Return _items.Values.ToList().GetEnumerator()
-            End SyncLock
+            Return _items.Values.ToList().GetEnumerator()
         End Function
 
         Private Function GetEnumeratorUntyped() As IEnumerator Implements IEnumerable.GetEnumerator
@@ -117,10 +96,7 @@ Namespace Microsoft.Practices.CompositeUI
         End Function
 
         Private Sub Store(ByVal id As String, ByVal item As TItem)
-            SyncLock _items
-                If _items.ContainsKey(id) Then Throw New ArgumentException("An object with id '" & id & "' is already in the collection.", NameOf(id))
-                _items.Add(id, item)
-            End SyncLock
+            _items.Add(id, item)
         End Sub
 
 #End Region

@@ -21,11 +21,7 @@ Namespace Microsoft.Practices.CompositeUI
 
         ''' <summary>Registers a service under the given type (replacing any earlier one).</summary>
         Public Sub Add(ByVal serviceType As Type, ByVal service As Object)
-            If serviceType Is Nothing Then Throw New ArgumentNullException(NameOf(serviceType))
-            If service Is Nothing Then Throw New ArgumentNullException(NameOf(service))
-            SyncLock _services
-                _services(serviceType) = service
-            End SyncLock
+            _services(serviceType) = service
         End Sub
 
 #End Region
@@ -46,11 +42,8 @@ Namespace Microsoft.Practices.CompositeUI
 
         ''' <summary>Finds a service here or in a parent; throws ServiceMissingException when missing and ensureExists.</summary>
         Public Function [Get](ByVal serviceType As Type, ByVal ensureExists As Boolean) As Object
-            If serviceType Is Nothing Then Throw New ArgumentNullException(NameOf(serviceType))
             Dim found As Object = Nothing
-            SyncLock _services
-                _services.TryGetValue(serviceType, found)
-            End SyncLock
+            _services.TryGetValue(serviceType, found)
             If found Is Nothing AndAlso _owner.Parent IsNot Nothing Then
                 found = _owner.Parent.Services.Get(serviceType, False)
             End If

@@ -58,13 +58,6 @@ Namespace Microsoft.Practices.EnterpriseLibrary.Validation
             End Get
         End Property
 
-        ''' <summary>Number of failures.</summary>
-        Public ReadOnly Property Count As Integer
-            Get
-                Return _results.Count
-            End Get
-        End Property
-
         ''' <summary>Enumerates the failures.</summary>
         Public Function GetEnumerator() As IEnumerator(Of ValidationResult) Implements IEnumerable(Of ValidationResult).GetEnumerator
             Return _results.GetEnumerator()

@@ -28,21 +28,14 @@ Namespace Microsoft.Practices.CompositeUI
 
         ''' <summary>Registers a workspace under a name (replacing any earlier one).</summary>
         Public Sub Add(ByVal workspace As IWorkspace, ByVal name As String)
-            If workspace Is Nothing Then Throw New ArgumentNullException(NameOf(workspace))
-            If name Is Nothing Then Throw New ArgumentNullException(NameOf(name))
-            SyncLock _workspaces
-                _workspaces(name) = workspace
-            End SyncLock
+            _workspaces(name) = workspace
         End Sub
 
         ''' <summary>The workspace with that name here or in a parent, or Nothing.</summary>
         Default Public ReadOnly Property Item(ByVal name As String) As IWorkspace
             Get
-                If name Is Nothing Then Return Nothing
                 Dim found As IWorkspace = Nothing
-                SyncLock _workspaces
-                    _workspaces.TryGetValue(name, found)
-                End SyncLock
+                _workspaces.TryGetValue(name, found)
                 If found Is Nothing AndAlso _owner.Parent IsNot Nothing Then found = _owner.Parent.Workspaces(name)
                 Return found
             End Get
@@ -63,8 +56,7 @@ Namespace Microsoft.Practices.CompositeUI.SmartParts
 
         ''' <summary>Adds (if needed), fills and brings a control to the front.</summary>
         Public Overloads Sub Show(ByVal smartPart As Object) Implements IWorkspace.Show
-            Dim ctl As Control = TryCast(smartPart, Control)
-            If ctl Is Nothing Then Throw New ArgumentException("The smart part must be a Control.", NameOf(smartPart))
+            Dim ctl As Control = DirectCast(smartPart, Control)
             Dim frm As Form = TryCast(ctl, Form)
             If frm IsNot Nothing Then
                 frm.TopLevel = False
