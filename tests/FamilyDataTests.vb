@@ -43,6 +43,18 @@ Public Class FamilyDataTests
     End Sub
 
     <Fact>
+    Public Sub J12_TheReferralShowsOnlyTheFieldsThatBelongToIt()
+        Dim c = New Composition().StartNew()
+        Dim shown = Function() String.Join(" ", {"cboOrganizationType", "cboOrganization", "txtReferOther"}.Where(Function(n) c.Find(Of Control)(n).Visible))
+        Composition.Pick(c.Find(Of ComboBox)("cboReferredToWIC"), "OUTR")
+        Assert.Equal("cboOrganizationType cboOrganization", shown())
+        Composition.Pick(c.Find(Of ComboBox)("cboReferredToWIC"), "OTHR")
+        Assert.Equal("txtReferOther", shown())
+        Composition.Pick(c.Find(Of ComboBox)("cboReferredToWIC"), "NONE")
+        Assert.Equal("", shown())
+    End Sub
+
+    <Fact>
     Public Sub J13_StateInvestigatorNeedsFullSecurityAndNoneHidesTheCombo()
         Dim c = New Composition().Open(Composition.FamilyA)
         Dim combo = c.Find(Of ComboBox)("cboInvestigator")

@@ -79,9 +79,24 @@ Namespace TALMEBEX.Infrastructure.Control
         ''' </summary>
         Protected Overrides Sub OnSelectedIndexChanged(ByVal e As EventArgs)
             Dim b As Binding = DataBindings("SelectedValue")
-            If b IsNot Nothing AndAlso SelectedIndex >= 0 AndAlso DataSource Is _lastList AndAlso b.BindingManagerBase.Position >= 0 Then b.WriteValue()
+            If b IsNot Nothing AndAlso SelectedIndex >= 0 AndAlso DataSource Is _lastList AndAlso b.BindingManagerBase.Position >= 0 Then
+                b.WriteValue()
+                ReadDerivedValues(b.BindingManagerBase)
+            End If
             _lastList = DataSource
             MyBase.OnSelectedIndexChanged(e)
+        End Sub
+
+        ''' <summary>
+        ''' Bindings to the item's read-only (derived) values are read again after a write: Mono's
+        ''' CurrencyManager does not push them when the item changes, as .NET Framework does.
+        ''' </summary>
+        Private Shared Sub ReadDerivedValues(ByVal manager As BindingManagerBase)
+            Dim properties As PropertyDescriptorCollection = TypeDescriptor.GetProperties(manager.Current)
+            For Each b As Binding In manager.Bindings
+                Dim p As PropertyDescriptor = properties.Find(b.BindingMemberInfo.BindingField, True)
+                If p IsNot Nothing AndAlso p.IsReadOnly Then b.ReadValue()
+            Next
         End Sub
 
         Private Sub OnBindingsChanged(ByVal sender As Object, ByVal e As CollectionChangeEventArgs)
