@@ -112,6 +112,15 @@ Public Class ModuleTests
     End Sub
 
     <Fact>
+    Public Sub J18_OpeningAnotherFamilyClosesTheScreenShownFirst()
+        Dim c = New Composition().Open(Composition.FamilyA)
+        Dim screen = c.Screen
+        c.StartNew()
+        Assert.True(screen.IsDisposed)
+        Assert.Single(c.Root.WorkItems.Single().Items.OfType(Of NewFamilyPresenter)())
+    End Sub
+
+    <Fact>
     Public Sub J19_LeavingTheAreaSwitchesTheClinicChangePromptOff()
         Dim c = New Composition().Open(Composition.FamilyA)
         Assert.True(c.Screen.PromptForClinicChange)

@@ -86,18 +86,22 @@ Public Class MainForm
 
 #Region "Commands"
     Public Sub OpenFamily(ByVal id As Guid)
+        CloseFamily()
         RaiseEvent FamilySearch(Me, New EventArgs(Of Guid, Integer)(id, 0))
     End Sub
 
     ''' <summary>
-    ''' Reserves a family id and starts a new family with it.
+    ''' Reserves a family id and starts a new family with it. Like Open and Family intake, it first
+    ''' asks the screen shown to close, so that only the new screen answers the shell.
     ''' </summary>
     Public Sub StartNewFamily()
         Dim id As Integer = _rootWorkItem.Services.Get(Of IForwardFacingIDService)(True).GetFamilyForwardFacingID()
+        CloseFamily()
         RaiseEvent FamilySearch(Me, New EventArgs(Of Guid, Integer)(Guid.Empty, id))
     End Sub
 
     Public Sub ShowFamilyIntake()
+        CloseFamily()
         RaiseEvent FamilyIntake(Me, System.EventArgs.Empty)
     End Sub
 
