@@ -339,7 +339,7 @@ Public Class NewFamily
             End If
         Next
 
-        pnlMembers.Controls.Clear()
+        ClearOutPanelControl()
 
         If Not CFamilyClinicListBindingSource Is Nothing Then
             CFamilyClinicListBindingSource.RaiseListChangedEvents = False
@@ -1109,8 +1109,8 @@ Public Class NewFamily
         If _loading = False AndAlso _binding = False AndAlso Not _presenter.BenefitFamily Is Nothing Then
             Dim mReferredToWIC As Object = cboReferredToWIC.SelectedValue
 
-            ' These three codes clear any stored organization and organization type.
-            If mReferredToWIC = "NONE" OrElse mReferredToWIC = "FAMF" OrElse mReferredToWIC = "OUTR" Then
+            ' These two codes clear any stored organization and organization type.
+            If mReferredToWIC = "NONE" OrElse mReferredToWIC = "FAMF" Then
                 _presenter.BenefitFamily.RefOrg_ID = Nothing
                 _presenter.BenefitFamily.OrganizationTypeCd = Nothing
 
