@@ -919,7 +919,7 @@ Public Class NewFamily
     ''' SelectionChangeCommitted fires only for user picks, not for values set in code or by
     ''' binding.
     ''' </summary>
-    Private Sub cboOrganizationType_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboOrganizationType.SelectionChangeCommitted
+    Private Sub cboOrganizationType_SelectionChangeCommitted(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboOrganizationType.SelectionChangeCommitted
         FillOrganization(True)
     End Sub
     Private Sub FillOrganization(ByVal changed As Boolean)

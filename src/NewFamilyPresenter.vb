@@ -340,9 +340,9 @@ Public Class NewFamilyPresenter
                         app = appList(0)
                         Dim ht As New Hashtable
                         ht.Add("ID", app.Part_ID)
-                        Dim investor As cParticipant = _datamodule.BenefitFamily.CurrentParticipants.FindFirstInTheList(ht)
+                        Dim applicant As cParticipant = _datamodule.BenefitFamily.CurrentParticipants.FindFirstInTheList(ht)
                         Dim fiIssued As New ClientList(Of cFI)
-                        fiIssued.AddRange(investor.cFIList)
+                        fiIssued.AddRange(applicant.cFIList)
                         ' Benefits are walked in ascending first-use order, and each qualifying
                         ' one overwrites decFirstUseDt. The result is therefore the latest
                         ' first-use date on or after the application date, with ties going to the
