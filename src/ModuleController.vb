@@ -43,8 +43,6 @@ Public Class ModuleController
    
     <EventSubscription("nodeClinicServicesFamilyIntakeFamily", Thread:=ThreadOption.UserInterface)> _
     Public Sub OnShowRisk(ByVal sender As Object, ByVal e As EventArgs)
-        Dim pIClinicServicesDataModuleService As IClinicServicesDataModuleService = Me.WorkItem.Services.Get(Of IClinicServicesDataModuleService)()
-
         Dim pView As INewFamily = ShowViewInWorkspace(Of TALMEBEX.NewFamily.NewFamily)("NewFamilyScreen", "MainWorkspace")
         Me.WorkItem.SmartParts.Remove(pView)
 

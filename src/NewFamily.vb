@@ -992,8 +992,8 @@ Public Class NewFamily
 
             ' Case and surrounding spaces of the stored code are ignored. OUTR marks organization
             ' type required; OTHR marks the description required.
-            extBase.SetRequired(lblOrganizationType, (Not String.IsNullOrWhiteSpace(mBenefitFamily.ReferredToWICCd) AndAlso String.Equals(mBenefitFamily.ReferredToWICCd.Trim, "OUTR".Trim, StringComparison.CurrentCultureIgnoreCase)))
-            extBase.SetRequired(lblOtherDesc, (Not String.IsNullOrWhiteSpace(mBenefitFamily.ReferredToWICCd) AndAlso String.Equals(mBenefitFamily.ReferredToWICCd.Trim, "OTHR".Trim, StringComparison.CurrentCultureIgnoreCase)))
+            extBase.SetRequired(lblOrganizationType, (Not String.IsNullOrWhiteSpace(mBenefitFamily.ReferredToWICCd) AndAlso String.Equals(mBenefitFamily.ReferredToWICCd.Trim, "OUTR", StringComparison.CurrentCultureIgnoreCase)))
+            extBase.SetRequired(lblOtherDesc, (Not String.IsNullOrWhiteSpace(mBenefitFamily.ReferredToWICCd) AndAlso String.Equals(mBenefitFamily.ReferredToWICCd.Trim, "OTHR", StringComparison.CurrentCultureIgnoreCase)))
 
         End If
 

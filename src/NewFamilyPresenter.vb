@@ -400,7 +400,6 @@ Public Class NewFamilyPresenter
             Dim listByMyLocalAgencies As New ClientList(Of cClinicList)
             Dim ClinicList As ClientList(Of cClinicList)
             Dim returnClinicList As New ClientList(Of cClinicList)
-            Dim a As Level
             Dim showSplitSnapshotInClinics As Boolean = True
 
             If View.Editing Then
@@ -410,8 +409,7 @@ Public Class NewFamilyPresenter
             Else
                 'New Family Clinic List secured by Elevation Policy
                 grant = GetUpdatePermissionLevel("IN Family")
-                a = Level.Self
-                If a = grant Then
+                If grant = Level.Self Then
                     'Get all clinics by LA
                     ClinicList = _laservice.GetClinicsInMyLocalAgencies(True)
                     Dim ht As New Hashtable
@@ -421,13 +419,11 @@ Public Class NewFamilyPresenter
                     listByMyLocalAgencies = ClinicList.FindIntheList(ht)
 
                 Else
-                    a = Level.Supervisor
-                    If a = grant Then
+                    If grant = Level.Supervisor Then
                         'Get clinics that are active and not snapShotIn clinic.
                         listByMyLocalAgencies = _laservice.GetMyClinics(True, True, userAppSettings.LAID)
                     Else
-                        a = Level.Cap
-                        If a = grant Then
+                        If grant = Level.Cap Then
                             'Get all active clinics that the cap can edit
                             listByMyLocalAgencies = _laservice.GetMyClinics(True)
                         End If
@@ -621,7 +617,7 @@ Public Class NewFamilyPresenter
             sp = _systemParmService.GetSystemParameter("System.FoodBenefitDeliveryMethod")
             If Not String.IsNullOrWhiteSpace(sp.CharacterValue) Then
                 ' The match ignores case and surrounding spaces, so " ebt " counts as EBT.
-                If String.Compare(sp.CharacterValue.Trim, "EBT".Trim, True) = 0 Then
+                If String.Compare(sp.CharacterValue.Trim, "EBT", True) = 0 Then
                     rtn = True
                 End If
             End If
