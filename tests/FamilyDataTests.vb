@@ -10,7 +10,7 @@ Imports TALMEBEX.LAClinicCountiesController.Interface.BusinessEntities
 Public Class FamilyDataTests
 
     <Fact>
-    Public Sub J9_TheFamilyIdLinkAsksTheShellToChooseAFamilyId()
+    Public Sub TheFamilyIdLinkAsksTheShellToChooseAFamilyId()
         Dim c = New Composition().Open(Composition.FamilyA)
         Dim link = c.Find(Of LinkLabel)("lblFamilyID")
         Assert.True(link.Visible)
@@ -19,7 +19,7 @@ Public Class FamilyDataTests
     End Sub
 
     <Fact>
-    Public Sub J12_ReferralAndOrganizationFollowTheChosenCodes()
+    Public Sub ReferralAndOrganizationFollowTheChosenCodes()
         Dim c = New Composition().Open(Composition.FamilyA)
         Dim family = c.Services.BenefitFamily
         Dim organizations = Function() c.Find(Of ComboBox)("cboOrganization").Items.Cast(Of cOrganizationReadOnly)().Select(Function(o) o.Name).ToList()
@@ -43,7 +43,7 @@ Public Class FamilyDataTests
     End Sub
 
     <Fact>
-    Public Sub J12_TheReferralShowsOnlyTheFieldsThatBelongToIt()
+    Public Sub TheReferralShowsOnlyTheFieldsThatBelongToIt()
         Dim c = New Composition().StartNew()
         Dim shown = Function() String.Join(" ", {"cboOrganizationType", "cboOrganization", "txtReferOther"}.Where(Function(n) c.Find(Of Control)(n).Visible))
         Composition.Pick(c.Find(Of ComboBox)("cboReferredToWIC"), "OUTR")
@@ -55,7 +55,7 @@ Public Class FamilyDataTests
     End Sub
 
     <Fact>
-    Public Sub J13_StateInvestigatorNeedsFullSecurityAndNoneHidesTheCombo()
+    Public Sub StateInvestigatorNeedsFullSecurityAndNoneHidesTheCombo()
         Dim c = New Composition().Open(Composition.FamilyA)
         Dim combo = c.Find(Of ComboBox)("cboInvestigator")
         combo.SelectedValue = "LOCL"
@@ -74,7 +74,7 @@ Public Class FamilyDataTests
     End Sub
 
     <Fact>
-    Public Sub J14_FamilyFieldsOfferActiveListsShowStoredValuesAndFeedThePrintoutMenu()
+    Public Sub FamilyFieldsOfferActiveListsShowStoredValuesAndFeedThePrintoutMenu()
         Dim c = New Composition().Open(Composition.FamilyA)
         Dim spoken = c.Find(Of ComboBox)("cboSpokenLanguage")
         ' The stored language is no longer active, yet it shows beside the active ones.
@@ -98,7 +98,7 @@ Public Class FamilyDataTests
     End Sub
 
     <Fact>
-    Public Sub J15_ValidationReportsTheMissingRequiredValues()
+    Public Sub ValidationReportsTheMissingRequiredValues()
         Dim c = New Composition().Open(Composition.FamilyA)
         Composition.Pick(c.Find(Of ComboBox)("cboEducationLevel"), "")
         Assert.Equal({"Mother's education level is required.", "Food benefit issuance is required for Leo Lopez."}, c.Errors())
@@ -106,7 +106,7 @@ Public Class FamilyDataTests
     End Sub
 
     <Fact>
-    Public Sub J16_SaveStoresAValidFamilyAndRefusesAnInvalidOne()
+    Public Sub SaveStoresAValidFamilyAndRefusesAnInvalidOne()
         Dim c = New Composition().StartNew()
         Dim id = c.Services.BenefitFamily.ID
         Composition.Pick(c.Find(Of ComboBox)("cboEducationLevel"), "COLL")
@@ -126,7 +126,7 @@ Public Class FamilyDataTests
     End Sub
 
     <Fact>
-    Public Sub J20_AUserWhoMayOnlyViewGetsAReadOnlyScreen()
+    Public Sub AUserWhoMayOnlyViewGetsAReadOnlyScreen()
         Dim c = New Composition().Open(Composition.FamilyB)
         Assert.False(c.Find(Of ComboBox)("cboEducationLevel").Enabled)
         Assert.False(c.Find(Of CheckBox)("chkInterpreter").Enabled)
@@ -141,7 +141,7 @@ Public Class FamilyDataTests
     End Sub
 
     <Fact>
-    Public Sub J21_GetClinicsFollowsTheUpdateLevelAndTheKindOfLogin()
+    Public Sub GetClinicsFollowsTheUpdateLevelAndTheKindOfLogin()
         Dim c = New Composition().StartNew()
         Dim names = Function() c.Presenter.GetClinics.Select(Function(k) k.Name).ToList()
         Dim familyLevel = c.Services.Data.UnitLevels.Single(Function(u) u.Unit = "IN Family")
@@ -167,7 +167,7 @@ Public Class FamilyDataTests
     End Sub
 
     <Fact>
-    Public Sub J21_PresenterValuesFromTheSystemParametersAndServices()
+    Public Sub PresenterValuesFromTheSystemParametersAndServices()
         Dim c = New Composition().Open(Composition.FamilyA)
         Dim p = c.Presenter
         Assert.Equal("B   ", p.DefaultFBIssuance)

@@ -7,7 +7,7 @@ Imports TALMEBEX.NewFamily
 Public Class MemberTests
 
     <Fact>
-    Public Sub J5_OnePanelPerMemberByRoleWithItsCaptionColourAndIndicators()
+    Public Sub OnePanelPerMemberByRoleWithItsCaptionColourAndIndicators()
         Dim c = New Composition().Open(Composition.FamilyA)
         Dim panels = c.Panels()
         Assert.Equal({"Endorser:|Maria Lopez", "Participant: |Sofia Lopez", "Participant: |Leo Lopez", "Participant: |Mateo Lopez",
@@ -40,7 +40,7 @@ Public Class MemberTests
     End Sub
 
     <Fact>
-    Public Sub J5_APregnantMemberShowsDeliveryDateWeeksOfGestationAndMiscarriage()
+    Public Sub APregnantMemberShowsDeliveryDateWeeksOfGestationAndMiscarriage()
         Dim c = New Composition().Open(Composition.FamilyB)
         Dim elena = c.Panel("Elena Ruiz")
         Assert.Equal({"Pregnant Woman", "03/01/2027", "Wks Gest:", elena.member.cParticipantList(0).WeeksGestationString, "MC", "IN"},
@@ -48,7 +48,7 @@ Public Class MemberTests
     End Sub
 
     <Fact>
-    Public Sub J7_NewMemberReservesAMemberIdAndAsksTheShellToBuildTheParticipant()
+    Public Sub NewMemberReservesAMemberIdAndAsksTheShellToBuildTheParticipant()
         Dim c = New Composition().Open(Composition.FamilyA)
         c.Services.CurrentFamilyMember = c.Services.BenefitFamily.cFamilyMemberList(0)
         Composition.Click(c.Find(Of LinkLabel)("lblNewMember"))
@@ -65,7 +65,7 @@ Public Class MemberTests
     End Sub
 
     <Fact>
-    Public Sub J8_J10_EditingAMemberOpensItAndGivesBlankIssuanceTheStateDefault()
+    Public Sub EditingAMemberOpensItAndGivesBlankIssuanceTheStateDefault()
         Dim c = New Composition().Open(Composition.FamilyA)
         Composition.Click(Composition.Part(Of LinkLabel)(c.Panel("Leo Lopez"), "lnkEdit"))
         Composition.Pump()
@@ -77,7 +77,7 @@ Public Class MemberTests
     End Sub
 
     <Fact>
-    Public Sub J10_PickingAnIssuanceStoresItOnTheParticipantAndRevalidates()
+    Public Sub PickingAnIssuanceStoresItOnTheParticipantAndRevalidates()
         Dim c = New Composition().Open(Composition.FamilyA)
         Dim combo = Composition.Part(Of ComboBox)(c.Panel("Leo Lopez"), "cboFBIssuance")
         combo.SelectedValue = "M   "
@@ -86,7 +86,7 @@ Public Class MemberTests
     End Sub
 
     <Fact>
-    Public Sub J11_InterpreterNeededReachesEveryParticipantExceptOnProxies()
+    Public Sub InterpreterNeededReachesEveryParticipantExceptOnProxies()
         Dim c = New Composition().Open(Composition.FamilyA)
         c.Find(Of CheckBox)("chkInterpreter").Checked = True
         Composition.Pump()
@@ -99,7 +99,7 @@ Public Class MemberTests
     End Sub
 
     <Fact>
-    Public Sub J22_MemberPanelIsYellowAndEditableForEndorsersAndProxiesAndOpensItsMember()
+    Public Sub MemberPanelIsYellowAndEditableForEndorsersAndProxiesAndOpensItsMember()
         Dim c = New Composition().Open(Composition.FamilyA)
         Dim proxy As New MemberPanel("proxies")
         Dim other As New MemberPanel("participant")

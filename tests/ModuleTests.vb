@@ -3,12 +3,12 @@ Imports TALMEBEX.Infrastructure.Interface
 Imports TALMEBEX.NewFamily
 
 ''' <summary>
-''' The shell's topics and commands, each reaching its job in the module.
+''' The shell's topics and commands, each reaching its handler in the module.
 ''' </summary>
 Public Class ModuleTests
 
     <Fact>
-    Public Sub J1_LoadAddsTheControlledWorkItemWhoseControllerAnswersTheTopics()
+    Public Sub LoadAddsTheControlledWorkItemWhoseControllerAnswersTheTopics()
         Dim c As New Composition()
         Dim controlled = c.Root.WorkItems.OfType(Of ControlledWorkItem(Of ModuleController))().Single()
         Assert.Same(controlled, controlled.Controller.WorkItem)
@@ -17,7 +17,7 @@ Public Class ModuleTests
     End Sub
 
     <Fact>
-    Public Sub J2_OpeningAStoredFamilyBindsItsFieldsMembersIssuanceDayAndValidation()
+    Public Sub OpeningAStoredFamilyBindsItsFieldsMembersIssuanceDayAndValidation()
         Dim c = New Composition().Open(Composition.FamilyA)
         Assert.Equal("Family", c.Screen.HeaderText)
         Assert.Equal("High School", c.Find(Of ComboBox)("cboEducationLevel").Text)
@@ -29,7 +29,7 @@ Public Class ModuleTests
     End Sub
 
     <Fact>
-    Public Sub J3_NewFamilyKeepsItsIdAndIsCreatedForTheUsersClinic()
+    Public Sub NewFamilyKeepsItsIdAndIsCreatedForTheUsersClinic()
         Dim c = New Composition().StartNew()
         Assert.Equal("New Family", c.Screen.HeaderText)
         Assert.Equal(2001, c.Root.Items("FFFamilyID"))
@@ -44,7 +44,7 @@ Public Class ModuleTests
     End Sub
 
     <Fact>
-    Public Sub J4_FamilyIntakeShowsTheFamilyInMemoryAgain()
+    Public Sub FamilyIntakeShowsTheFamilyInMemoryAgain()
         Dim c = New Composition().Open(Composition.FamilyA)
         Dim inMemory = c.Services.BenefitFamily
         inMemory.MotherEducationCd = "COLL"
@@ -56,7 +56,7 @@ Public Class ModuleTests
     End Sub
 
     <Fact>
-    Public Sub J6_OverAgeAndDeceasedMembersAreShownOnRequestAndFlaggedWhileHidden()
+    Public Sub OverAgeAndDeceasedMembersAreShownOnRequestAndFlaggedWhileHidden()
         Dim c = New Composition().Open(Composition.FamilyA)
         Dim names = Function() c.Panels().Select(Function(p) p.lblEndorserData.Text).ToList()
         Assert.DoesNotContain("Diego Lopez", names())
@@ -73,7 +73,7 @@ Public Class ModuleTests
     End Sub
 
     <Fact>
-    Public Sub J17_RefreshRebindsTheFamilyOrStartsANewOneWhenNoneIsLoaded()
+    Public Sub RefreshRebindsTheFamilyOrStartsANewOneWhenNoneIsLoaded()
         Dim c = New Composition().Open(Composition.FamilyA)
         c.Services.BenefitFamily.MotherEducationCd = Nothing
         c.Window.RefreshFamily()
@@ -92,7 +92,7 @@ Public Class ModuleTests
     End Sub
 
     <Fact>
-    Public Sub J18_CloseReleasesThePanelsAndClosesTheView()
+    Public Sub CloseReleasesThePanelsAndClosesTheView()
         Dim c = New Composition().Open(Composition.FamilyA)
         Dim screen = c.Screen
         Dim panels = c.Panels()
@@ -112,7 +112,7 @@ Public Class ModuleTests
     End Sub
 
     <Fact>
-    Public Sub J18_OpeningAnotherFamilyClosesTheScreenShownFirst()
+    Public Sub OpeningAnotherFamilyClosesTheScreenShownFirst()
         Dim c = New Composition().Open(Composition.FamilyA)
         Dim screen = c.Screen
         c.StartNew()
@@ -121,7 +121,7 @@ Public Class ModuleTests
     End Sub
 
     <Fact>
-    Public Sub J19_LeavingTheAreaSwitchesTheClinicChangePromptOff()
+    Public Sub LeavingTheAreaSwitchesTheClinicChangePromptOff()
         Dim c = New Composition().Open(Composition.FamilyA)
         Assert.True(c.Screen.PromptForClinicChange)
         c.Window.ChangeArea()
